@@ -593,7 +593,7 @@ Public Class RptMT0892_Out
                         End If
                         dtbTitle.Rows.Add(drwNewRow)
                     End If
-                    If mfrmFrom.gudt項目Data(i).mintFlag = 10 Or mfrmFrom.gudt項目Data(i).mintFlag = 10 Then
+                    If mfrmFrom.gudt項目Data(i).mintFlag = 10 Or mfrmFrom.gudt項目Data(i).mintFlag = 11 Then
                         intJ = intJ + 1
                         drwNewRow = dtbTitle.NewRow()
                         drwNewRow("POSY") = mfrmFrom.gudt項目Data(i).mintPosY
