@@ -15,7 +15,7 @@ Public Class RptMT0892_OutTests
         sub印刷条件設定()
     End Sub
 
-    Private Function fnc印刷() As RptMT0892_Out
+    Private Function fnc実行() As RptMT0892_Out
         Dim rpt As New RptMT0892_Out
         rpt.Run()
         Return rpt
@@ -32,7 +32,7 @@ Public Class RptMT0892_OutTests
 
     <Fact>
     Public Sub 明細と日計月計()
-        Dim doc = fnc印刷().Document
+        Dim doc = fnc実行().Document
 
         Assert.Equal({"PageHeader", "GH_HDATE_M", "GH_HDATE_D", "Detail", "Detail", "GF_HDATE_D", "GF_HDATE_M",
                       "GH_HDATE_M", "GH_HDATE_D", "Detail", "GF_HDATE_D", "GF_HDATE_M", "PageFooter"}, doc.Sections.Select(Function(s) s.Name))
@@ -50,7 +50,7 @@ Public Class RptMT0892_OutTests
     <Fact>
     Public Sub ページヘッダーの識別()
         gobjCommDB.mintPrintSEQ_999 = 42
-        Dim dicHead = fnc表示(fnc印刷(), "PageHeader")
+        Dim dicHead = fnc表示(fnc実行(), "PageHeader")
         Assert.Equal("支払予定表", dicHead("txtHead"))
         Assert.Equal("MT0892", dicHead("txtPGMID"))
         Assert.Equal("1.0.0", dicHead("txtVer"))
@@ -60,7 +60,7 @@ Public Class RptMT0892_OutTests
         Assert.True(dicHead.ContainsKey("Label5"))
 
         gintIniTotalPage = 1
-        Dim rpt = fnc印刷()
+        Dim rpt = fnc実行()
         dicHead = fnc表示(rpt, "PageHeader")
         Assert.False(dicHead.ContainsKey("txtPage"))
         Assert.False(dicHead.ContainsKey("Label5"))
@@ -79,7 +79,7 @@ Public Class RptMT0892_OutTests
         gFrmプリント範囲.txt日付To.Text = "2026/02/28"
         gFrmプリント範囲.txt分類From.Text = "A"
         gFrmプリント範囲.txt分類To.Text = "Z"
-        Dim dicHead = fnc表示(fnc印刷(), "PageHeader")
+        Dim dicHead = fnc表示(fnc実行(), "PageHeader")
 
         Assert.Equal({"仕入先", "100", "～", "310"}, {dicHead("lbl1"), dicHead("lbl1From"), dicHead("lbl1Kara"), dicHead("lbl1To")})
         Assert.Equal({"店舗", "支払予定日", "分類"}, {dicHead("lbl2"), dicHead("lbl3"), dicHead("lbl4")})
@@ -93,7 +93,7 @@ Public Class RptMT0892_OutTests
         gintRbn1_Type = 2
         gintRbn2_Type = 1
         gintRbn3_Type = 2
-        Dim rpt = fnc印刷()
+        Dim rpt = fnc実行()
         Dim dicHead = fnc表示(rpt, "PageHeader")
         Assert.Equal({"出力区分  残高あり", "支払方法  振込", "並び順  仕入先順"}, {dicHead("lbl12"), dicHead("lbl11"), dicHead("lbl13")})
         Assert.Equal({"支払予定日", "仕入先", "仕入先名", "締日", "前月残", "今回支払", "メモ2"},
@@ -105,7 +105,7 @@ Public Class RptMT0892_OutTests
     <Fact>
     Public Sub 明細なしと取込エラー()
         sub明細読込(mstrRows.Take(1).ToArray())
-        Assert.Equal({"PageHeader", "PageFooter"}, fnc印刷().Document.Sections.Select(Function(s) s.Name))
+        Assert.Equal({"PageHeader", "PageFooter"}, fnc実行().Document.Sections.Select(Function(s) s.Name))
 
         sub明細読込(mstrRows)
         gdtbMain.Rows(1)("HARAI") = DBNull.Value
@@ -118,7 +118,7 @@ Public Class RptMT0892_OutTests
     Public Sub 自由選択はフラグ10と11()
         sub項目設定(1, 11, 1, "店舗", 1)
         sub項目設定(6, 10, 4, "部門", 1)
-        Dim dicHead = fnc表示(fnc印刷(), "PageHeader")
+        Dim dicHead = fnc表示(fnc実行(), "PageHeader")
         Assert.Equal({"店舗", "自由選択"}, {dicHead("lbl1"), dicHead("lbl1From")})
         Assert.Equal({"部門", "自由選択"}, {dicHead("lbl4"), dicHead("lbl4From")})
         Assert.False(dicHead.ContainsKey("lbl1Kara") OrElse dicHead.ContainsKey("lbl4Kara"))
@@ -130,7 +130,7 @@ Public Class RptMT0892_OutTests
         sub項目設定(1, 0, 1, "店舗", 1)
         gFrmプリント範囲.txt店舗From.Text = "12"
         gFrmプリント範囲.txt日付To.Visible = False
-        Dim dicHead = fnc表示(fnc印刷(), "PageHeader")
+        Dim dicHead = fnc表示(fnc実行(), "PageHeader")
         Assert.Equal({"店舗", "12", "支払予定日"}, {dicHead("lbl1"), dicHead("lbl1From"), dicHead("lbl2")})
         Assert.False(dicHead.ContainsKey("lbl1Kara") OrElse dicHead.ContainsKey("lbl1To") OrElse dicHead.ContainsKey("lbl2Kara") OrElse dicHead.ContainsKey("lbl2To"))
     End Sub
@@ -142,7 +142,7 @@ Public Class RptMT0892_OutTests
         For intNo = 1 To 11
             sub項目設定(intNo + 3, 1, intNo, "項目" & intNo, 0)
         Next
-        Dim dicHead = fnc表示(fnc印刷(), "PageHeader")
+        Dim dicHead = fnc表示(fnc実行(), "PageHeader")
         Assert.Equal("項目10", dicHead("lbl10"))
         Assert.DoesNotContain("項目11", dicHead.Values)
     End Sub
@@ -150,7 +150,7 @@ Public Class RptMT0892_OutTests
     <Fact>
     Public Sub 選択項目の種別が範囲外ならレイアウトのまま()
         gintRbn2_Type = 9
-        Assert.Equal("発注種別1", fnc表示(fnc印刷(), "PageHeader")("lbl11"))
+        Assert.Equal("発注種別1", fnc表示(fnc実行(), "PageHeader")("lbl11"))
     End Sub
 
 End Class
