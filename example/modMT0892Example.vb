@@ -46,9 +46,9 @@ Public Module modMT0892Example
 
         gFrmプリント範囲 = New Frmプリント範囲.mFrmプリント範囲
         gFrmプリント範囲.lbl年月.Visible = False
-        gFrmプリント範囲.gudt項目Data(1) = New Frmプリント範囲.mFrmプリント範囲.udt項目Data With {.mintFlag = 1, .mintPosY = 1, .mstrName = "店舗", .mintToTxtFlag = 1}
-        gFrmプリント範囲.gudt項目Data(3) = New Frmプリント範囲.mFrmプリント範囲.udt項目Data With {.mintFlag = 1, .mintPosY = 2, .mstrName = "支払予定日", .mintToTxtFlag = 1}
-        gFrmプリント範囲.gudt項目Data(7) = New Frmプリント範囲.mFrmプリント範囲.udt項目Data With {.mintFlag = 1, .mintPosY = 3, .mstrName = "仕入先", .mintToTxtFlag = 1}
+        sub項目設定(1, 1, 1, "店舗", 1)
+        sub項目設定(3, 1, 2, "支払予定日", 1)
+        sub項目設定(7, 1, 3, "仕入先", 1)
 
         gudtラジオボックス項目Data(1) = New udtラジオボックス項目Data With {.mintFlag = 1, .mstrGbxNm = "出力区分", .mstrchkNm1 = "全件", .mstrchkNm2 = "残高あり"}
         gudtラジオボックス項目Data(2) = New udtラジオボックス項目Data With {.mintFlag = 1, .mstrGbxNm = "支払方法", .mstrchkNm1 = "振込", .mstrchkNm2 = "手形"}
@@ -59,6 +59,11 @@ Public Module modMT0892Example
             .mstrHeaderNm5 = "前月残", .mstrHeaderNm6 = "仕入計", .mstrHeaderNm7 = "支払額", .mstrHeaderNm8 = "残高",
             .mstrHeaderNm9 = "前回支払", .mstrHeaderNm10 = "今回支払", .mstrHeaderNm11 = "メモ1", .mstrHeaderNm12 = "メモ2"}
         gudt帳票ヘッダー項目Data(2) = New udt帳票ヘッダー項目Data With {.mstrHeaderNm1 = "日計", .mstrHeaderNm2 = "月計"}
+    End Sub
+
+    ''' <summary>印刷範囲指定画面の項目 intNo の設定（フラグ、縦位置、名称、To 表示フラグ）。</summary>
+    Public Sub sub項目設定(ByVal intNo As Integer, ByVal intFlag As Integer, ByVal intPosY As Integer, ByVal strName As String, ByVal intToFlag As Integer)
+        gFrmプリント範囲.gudt項目Data(intNo) = New Frmプリント範囲.mFrmプリント範囲.udt項目Data With {.mintFlag = intFlag, .mintPosY = intPosY, .mstrName = strName, .mintToTxtFlag = intToFlag}
     End Sub
 
     ''' <summary>name=value を、その名前の印刷範囲指定画面の入力欄、または共通変数（Integer）に設定する。</summary>

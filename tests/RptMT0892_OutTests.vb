@@ -26,10 +26,6 @@ Public Class RptMT0892_OutTests
         Return rpt.Sections(strSection).Controls.Where(Function(c) c.Visible).ToDictionary(Function(c) c.Name, Function(c) c.Text)
     End Function
 
-    Private Sub sub項目設定(ByVal intNo As Integer, ByVal intFlag As Integer, ByVal intPosY As Integer, ByVal strName As String, ByVal intToFlag As Integer)
-        gFrmプリント範囲.gudt項目Data(intNo) = New Frmプリント範囲.mFrmプリント範囲.udt項目Data With {.mintFlag = intFlag, .mintPosY = intPosY, .mstrName = strName, .mintToTxtFlag = intToFlag}
-    End Sub
-
     <Fact>
     Public Sub 明細と日計月計()
         Dim doc = fnc実行().Document

@@ -134,6 +134,7 @@ Namespace DataDynamics.ActiveReports
         Public Sub Run()
             Dim lstGroups = Sections.OfType(Of GroupHeader).ToList()
             Dim lstFooters = Sections.OfType(Of GroupFooter).Reverse().ToList()
+            Dim lstSubTotals = Sections.SelectMany(Function(sec) sec.Controls.OfType(Of TextBox)).Where(Function(txt) txt.SummaryType = "SubTotal").ToList()
             Dim objKeys(lstGroups.Count - 1) As Object
             Dim blnFirst = True
 
@@ -156,14 +157,14 @@ Namespace DataDynamics.ActiveReports
                 If Not blnFirst Then PrintFooters(lstFooters, intLevel)
                 For intG = intLevel To lstGroups.Count - 1
                     objKeys(intG) = Fields(lstGroups(intG).DataField).Value
-                    For Each txt In SubTotals()
+                    For Each txt In lstSubTotals
                         If txt.SummaryGroup = lstGroups(intG).Name Then txt.decSum = 0
                     Next
                     PrintSection(lstGroups(intG))
                 Next
                 blnFirst = False
 
-                For Each txt In SubTotals()
+                For Each txt In lstSubTotals
                     txt.decSum += CDec(Fields(txt.DataField).Value)
                 Next
                 For Each sec In Sections.OfType(Of Detail)
@@ -175,10 +176,6 @@ Namespace DataDynamics.ActiveReports
                 PrintSection(sec)
             Next
         End Sub
-
-        Private Function SubTotals() As IEnumerable(Of TextBox)
-            Return Sections.SelectMany(Function(sec) sec.Controls.OfType(Of TextBox)).Where(Function(txt) txt.SummaryType = "SubTotal")
-        End Function
 
         Private Sub PrintFooters(ByVal lstFooters As List(Of GroupFooter), ByVal intLevel As Integer)
             For intG = lstFooters.Count - 1 To intLevel Step -1
