@@ -401,7 +401,6 @@ Public Class RptMT0892_Out
 
         ' Filled and sorted here, then emptied once its rows are copied into the sorted table.
         Dim dtbTitle_New As New DataTable
-        Dim dtbTitle As DataTable
         Dim dtbTitle_Buff As DataTable
         Dim mintMaxline As Integer
         Dim mstrSort As String
@@ -435,12 +434,10 @@ Public Class RptMT0892_Out
 
         ' The unsorted rows are no longer needed once the sorted copy holds them all.
         dtbTitle_New.Clear()
-        dtbTitle = dtbTitle_Buff
 
 
         '検索条件設定処理
-        Sub検索条件設定(dtbTitle, mintMaxline)
-        dtbTitle = Nothing
+        Sub検索条件設定(dtbTitle_Buff, mintMaxline)
 
         'ラジオボックス発注種別1
         If gudtラジオボックス項目Data(2).mintFlag = 1 Then
@@ -538,19 +535,17 @@ Public Class RptMT0892_Out
     ''' a flag that says whether To is shown.
     ''' </summary>
     Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
-        Dim clm As DataColumn
-
         dtbtitle.Clear()
 
         ' Columns.Add fails on a name that already exists, so this must receive a table with no
         ' columns yet; Clear above only removes rows.
-        clm = dtbtitle.Columns.Add("NAME", Type.GetType("System.String"))
-        clm = dtbtitle.Columns.Add("POSY", Type.GetType("System.Int32"))
-        clm = dtbtitle.Columns.Add("FROM", Type.GetType("System.String"))
+        dtbtitle.Columns.Add("NAME", Type.GetType("System.String"))
+        dtbtitle.Columns.Add("POSY", Type.GetType("System.Int32"))
+        dtbtitle.Columns.Add("FROM", Type.GetType("System.String"))
         ' The column is named "To" but is written as "TO" elsewhere; DataRow lookup by name falls
         ' back to a case-insensitive match, so both spellings reach this column.
-        clm = dtbtitle.Columns.Add("To", Type.GetType("System.String"))
-        clm = dtbtitle.Columns.Add("TOFLAG", Type.GetType("System.Int32"))
+        dtbtitle.Columns.Add("To", Type.GetType("System.String"))
+        dtbtitle.Columns.Add("TOFLAG", Type.GetType("System.Int32"))
 
         ' Defaults mean a row that skips "TO" or "TOFLAG" still reads back as "" and 0, never
         ' DBNull, so the CStr and CInt calls in Sub検索条件設定 hold.
